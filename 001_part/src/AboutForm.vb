@@ -10,4 +10,15 @@ Public NotInheritable Class AboutForm
         SetupForm()
     End Sub
 #End Region
+
+    ''' <summary>
+    ''' Shows the application name, the title with its version and the program's icon.
+    ''' </summary>
+    Private Sub SetupForm()
+        Me.Text = AppInfo.AppName
+        Me.Icon = Resources2.icon
+        Me.Label1.Text = AppInfo.AppName
+        Me.Label2.Text = AppInfo.Title
+        Me.PictureBox1.Image = Resources2.icon.ToBitmap()
+    End Sub
 End Class

@@ -6,7 +6,7 @@ Public NotInheritable Class AppInfo
     ''' <summary>
     ''' Built once per process from the major and minor version numbers.
     ''' </summary>
-    Private Shared Title As String = StringTable.GetString(2057778623) & EnvironmentInfo.MajorVersion() & StringTable.GetString(2057778533) & EnvironmentInfo.MinorVersion()
-    Private Shared AppName As String = StringTable.GetString(2057778541)
+    Friend Shared Title As String = StringTable.GetString(2057778623) & EnvironmentInfo.MajorVersion() & StringTable.GetString(2057778533) & EnvironmentInfo.MinorVersion()
+    Friend Shared AppName As String = StringTable.GetString(2057778541)
     Private Shared UpdateCode As Integer = 12
 End Class

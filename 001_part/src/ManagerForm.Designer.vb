@@ -84,4 +84,165 @@ Partial Class ManagerForm
     Private btnInfo As System.Windows.Forms.ToolStripButton
 
     Private components As System.ComponentModel.IContainer = Nothing
+
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.toolStrip1 = New System.Windows.Forms.ToolStrip()
+        Me.btnRefresh = New System.Windows.Forms.ToolStripButton()
+        Me.btnRemoveVol = New System.Windows.Forms.ToolStripButton()
+        Me.toolStripButton1 = New System.Windows.Forms.ToolStripButton()
+        Me.toolStripButton2 = New System.Windows.Forms.ToolStripButton()
+        Me.toolStripButton3 = New System.Windows.Forms.ToolStripButton()
+        Me.btnInfo = New System.Windows.Forms.ToolStripButton()
+        Me.statusStrip1 = New System.Windows.Forms.StatusStrip()
+        Me.statusLabel = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.CntText = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.lvServices = New System.Windows.Forms.ListView()
+        Me.columnHeader1 = New System.Windows.Forms.ColumnHeader()
+        Me.columnHeader2 = New System.Windows.Forms.ColumnHeader()
+        Me.columnHeader3 = New System.Windows.Forms.ColumnHeader()
+        Me.columnHeader4 = New System.Windows.Forms.ColumnHeader()
+        Me.columnHeader5 = New System.Windows.Forms.ColumnHeader()
+        Me.columnHeader6 = New System.Windows.Forms.ColumnHeader()
+        Me.columnHeader7 = New System.Windows.Forms.ColumnHeader()
+        Me.imageList1 = New System.Windows.Forms.ImageList(Me.components)
+        Me.toolStrip1.SuspendLayout()
+        Me.statusStrip1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'toolStrip1
+        '
+        Me.toolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.btnRefresh, Me.btnRemoveVol, Me.toolStripButton1, Me.toolStripButton2, Me.toolStripButton3, Me.btnInfo})
+        Me.toolStrip1.Location = New System.Drawing.Point(0, 0)
+        Me.toolStrip1.Name = "toolStrip1"
+        Me.toolStrip1.TabIndex = 0
+        '
+        'btnRefresh
+        '
+        Me.btnRefresh.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.btnRefresh.Name = "btnRefresh"
+        Me.btnRefresh.Text = "Refresh"
+        AddHandler Me.btnRefresh.Click, AddressOf btnRefresh_Click
+        '
+        'btnRemoveVol
+        '
+        Me.btnRemoveVol.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.btnRemoveVol.Name = "btnRemoveVol"
+        Me.btnRemoveVol.Text = "Remove"
+        AddHandler Me.btnRemoveVol.Click, AddressOf btnRemoveVol_Click
+        '
+        'toolStripButton1
+        '
+        Me.toolStripButton1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.toolStripButton1.Name = "toolStripButton1"
+        Me.toolStripButton1.Text = "Save baseline"
+        AddHandler Me.toolStripButton1.Click, AddressOf toolStripButton1_Click
+        '
+        'toolStripButton2
+        '
+        Me.toolStripButton2.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.toolStripButton2.Name = "toolStripButton2"
+        Me.toolStripButton2.Text = "Services"
+        AddHandler Me.toolStripButton2.Click, AddressOf toolStripButton2_Click
+        '
+        'toolStripButton3
+        '
+        Me.toolStripButton3.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.toolStripButton3.Name = "toolStripButton3"
+        Me.toolStripButton3.Text = "Scheduled tasks"
+        AddHandler Me.toolStripButton3.Click, AddressOf toolStripButton3_Click
+        '
+        'btnInfo
+        '
+        Me.btnInfo.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.btnInfo.Name = "btnInfo"
+        Me.btnInfo.Text = "About"
+        AddHandler Me.btnInfo.Click, AddressOf btnInfo_Click
+        '
+        'statusStrip1
+        '
+        Me.statusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.statusLabel, Me.CntText})
+        Me.statusStrip1.Name = "statusStrip1"
+        Me.statusStrip1.TabIndex = 2
+        '
+        'statusLabel
+        '
+        Me.statusLabel.Name = "statusLabel"
+        '
+        'CntText
+        '
+        Me.CntText.Name = "CntText"
+        '
+        'lvServices
+        '
+        Me.lvServices.CheckBoxes = True
+        Me.lvServices.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.columnHeader1, Me.columnHeader2, Me.columnHeader3, Me.columnHeader4, Me.columnHeader5, Me.columnHeader6, Me.columnHeader7})
+        Me.lvServices.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.lvServices.FullRowSelect = True
+        Me.lvServices.HideSelection = False
+        Me.lvServices.Name = "lvServices"
+        Me.lvServices.SmallImageList = Me.imageList1
+        Me.lvServices.TabIndex = 1
+        Me.lvServices.UseCompatibleStateImageBehavior = False
+        Me.lvServices.View = System.Windows.Forms.View.Details
+        AddHandler Me.lvServices.ItemChecked, AddressOf lvServices_ItemChecked
+        '
+        'columnHeader1
+        '
+        Me.columnHeader1.Text = "Name"
+        Me.columnHeader1.Width = 140
+        '
+        'columnHeader2
+        '
+        Me.columnHeader2.Text = "Command"
+        Me.columnHeader2.Width = 260
+        '
+        'columnHeader3
+        '
+        Me.columnHeader3.Text = "Location"
+        Me.columnHeader3.Width = 70
+        '
+        'columnHeader4
+        '
+        Me.columnHeader4.Text = "Type"
+        Me.columnHeader4.Width = 150
+        '
+        'columnHeader5
+        '
+        Me.columnHeader5.Text = "Running"
+        Me.columnHeader5.Width = 70
+        '
+        'columnHeader6
+        '
+        Me.columnHeader6.Text = "File"
+        Me.columnHeader6.Width = 200
+        '
+        'columnHeader7
+        '
+        Me.columnHeader7.Text = "Marker"
+        Me.columnHeader7.Width = 60
+        '
+        'imageList1
+        '
+        Me.imageList1.ColorDepth = System.Windows.Forms.ColorDepth.Depth32Bit
+        Me.imageList1.ImageSize = New System.Drawing.Size(16, 16)
+        '
+        'ManagerForm
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(960, 480)
+        Me.Controls.Add(Me.lvServices)
+        Me.Controls.Add(Me.statusStrip1)
+        Me.Controls.Add(Me.toolStrip1)
+        Me.Name = "ManagerForm"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.toolStrip1.ResumeLayout(False)
+        Me.toolStrip1.PerformLayout()
+        Me.statusStrip1.ResumeLayout(False)
+        Me.statusStrip1.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
 End Class

@@ -176,6 +176,13 @@ Friend Module PathResolver
     End Function
 
     ''' <summary>
+    ''' True when the file lies in the system folder; False when that folder is unknown.
+    ''' </summary>
+    Public Function IsSystemFile(ByVal filePath As String) As Boolean
+        Return Environment.SystemDirectory <> String.Empty AndAlso filePath.StartsWith(Environment.SystemDirectory.TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar, StringComparison.OrdinalIgnoreCase)
+    End Function
+
+    ''' <summary>
     ''' Lowercases the whole path and rewrites one system-directory form into another. The rewrite
     ''' is skipped when the target form is already present, so a second call changes nothing.
     ''' </summary>

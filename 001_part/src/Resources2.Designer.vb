@@ -38,4 +38,14 @@ Friend NotInheritable Class Resources2
             Return CType(obj, System.Drawing.Icon)
         End Get
     End Property
+
+    '''<summary>
+    '''  Returns the task image.
+    '''</summary>
+    Friend Shared ReadOnly Property taskImage() As System.Drawing.Bitmap
+        Get
+            Dim obj As Object = ResourceManager.GetObject("taskImage", resourceCulture)
+            Return CType(obj, System.Drawing.Bitmap)
+        End Get
+    End Property
 End Class

@@ -193,4 +193,14 @@ Partial Friend Module ServiceHelper
         Manual = 3
         Disabled = 4
     End Enum
+
+    ''' <summary>
+    ''' The service methods that ReadServiceStatus invokes.
+    ''' </summary>
+    Public Enum ServiceAction As Integer
+        StartService
+        StopService
+        PauseService
+        ChangeStartMode
+    End Enum
 End Module

@@ -65,10 +65,10 @@ Partial Public NotInheritable Class StartupManager
     Public Sub CreateShortcut(ByVal directory As Object, ByVal dispLink As String, ByVal destination As String)
 
         Try
-            ' directory is late-bound, so an object with a CreateShortcut(name, target) method
-            ' handles the call. Otherwise it is used as a folder path and a .lnk named after
-            ' dispLink is written there.
-            directory.CreateShortcut(dispLink, destination)
+            ' directory is late-bound, so a registry key takes the entry as a value named
+            ' dispLink. Otherwise it is used as a folder path and a .lnk named after dispLink is
+            ' written there.
+            directory.SetValue(dispLink, destination)
         Catch ex As Exception
 
             ' directory does not exist
@@ -357,6 +357,7 @@ Partial Public NotInheritable Class StartupManager
                 Catch ex As Exception
                 End Try
             Next
+            tasks = New TaskScheduler.ScheduledTasks().GetTaskNames()
         Catch ex As Exception
         End Try
     End Sub
@@ -554,10 +555,10 @@ Partial Public NotInheritable Class StartupManager
             ' CStr turns a missing value into an empty string. A value that cannot convert to
             ' String throws, reaches the message box below, and that row is skipped.
             retrievedVal(1) = CStr(key.GetValue(Val))
-            retrievedVal(5) = PathHelper.ExtractFilePath(retrievedVal(1))
+            retrievedVal(5) = PathResolver.ResolveExecutablePath(retrievedVal(1))
 
             ' An empty extracted path counts as program location.
-            If retrievedVal(5) <> String.Empty AndAlso PathHelper.IsSystemFile(retrievedVal(5)) = True Then
+            If retrievedVal(5) <> String.Empty AndAlso PathResolver.IsSystemFile(retrievedVal(5)) = True Then
                 retrievedVal(2) = clsConst.cSYSTEM_LOCATION
             Else
                 retrievedVal(2) = clsConst.cPROGRAM_LOCATION
@@ -614,6 +615,60 @@ Partial Public NotInheritable Class StartupManager
             ' value.
             MessageBox.Show(ex.Message)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Adds the files of a startup folder to the list.
+    ''' </summary>
+    ''' <param name="files">Files to add.</param>
+    ''' <param name="isDefaultSearch">Indicates if the entries are enabled.</param>
+    ''' <param name="EntryType">Type of entry to output; it resolves back to the folder.</param>
+    ''' <param name="getUperLocation">Indicates if the entry uses the upper location.</param>
+    ''' <remarks></remarks>
+    Private Sub PrepareAndAddDataToList(ByVal files() As String, ByVal isDefaultSearch As Boolean, ByVal EntryType As String, ByVal getUperLocation As Boolean)
+        For Each file As String In files
+            Try
+                retrievedVal(0) = IO.Path.GetFileNameWithoutExtension(file)
+                ' a file that is no shortcut stands for itself
+                Try
+                    retrievedVal(1) = New clsShortcut.ShellShortcut(file).Path
+                Catch ex As Exception
+                    retrievedVal(1) = file
+                End Try
+                retrievedVal(5) = PathResolver.ResolveExecutablePath(retrievedVal(1))
+                If retrievedVal(5) <> String.Empty AndAlso PathResolver.IsSystemFile(retrievedVal(5)) Then
+                    retrievedVal(2) = clsConst.cSYSTEM_LOCATION
+                Else
+                    retrievedVal(2) = clsConst.cPROGRAM_LOCATION
+                End If
+                retrievedVal(3) = EntryType
+                If DoesContainPossibleException(IO.Path.GetFileName(retrievedVal(5))) Then
+                    retrievedVal(4) = clsConst.cSYSTEM_LOCATION
+                Else
+                    retrievedVal(4) = clsConst.cPROGRAM_LOCATION
+                End If
+                ' the extension without its dot, so that column 0, sSHORTCUT_EXT and column 6 give
+                ' the file name again
+                retrievedVal(6) = IO.Path.GetExtension(file).TrimStart("."c)
+
+                Dim lst As New ListViewItem(retrievedVal)
+                Dim Ico = IconHelper.GetIcon(If(retrievedVal(5) <> String.Empty, retrievedVal(5), file), IconHelper.IconSize.Small, String.Empty)
+                If Ico IsNot Nothing Then
+                    IL.Images.Add(Ico)
+                    lst.ImageIndex = IL.Images.Count - 1
+                Else
+                    lst.ImageIndex = 0
+                End If
+                lst.Checked = isDefaultSearch
+                If isDefaultSearch = True Then
+                    AdjustColor(retrievedVal(1), lst, getUperLocation)
+                End If
+                LV.Items.Add(lst)
+                Windows.Forms.Application.DoEvents()
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
+            End Try
+        Next
     End Sub
 
     ''' <summary>

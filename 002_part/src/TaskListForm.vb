@@ -13,8 +13,8 @@ Partial Public NotInheritable Class TaskListForm
         schedTasks = New TaskScheduler.ScheduledTasks
         Me.Text = StringTable.GetString(720986060)
 
-        Me.Icon = ResourceLoader.AppIcon()
-        Me.imlIcons.Images.Add(ResourceLoader.TaskImage())
+        Me.Icon = Resources2.icon
+        Me.imlIcons.Images.Add(Resources2.taskImage)
 
         AddHandler Me.lvTasks.SelectedIndexChanged, AddressOf lvTasks_SelectedIndexChanged
 
@@ -48,7 +48,7 @@ Partial Public NotInheritable Class TaskListForm
             ListItemList(2) = currentTask.ApplicationName
 
             li = New ListViewItem(ListItemList)
-            ico = IconHelper.GetFileIcon(ListItemList(2), IconHelper.IconSize.Small, String.Empty)
+            ico = IconHelper.GetIcon(ListItemList(2), IconHelper.IconSize.Small, String.Empty)
             If Not ico Is Nothing Then
                 Me.imlIcons.Images.Add(ico)
                 ' The icon was just added, so it is the last image in the list.
@@ -86,9 +86,24 @@ Partial Public NotInheritable Class TaskListForm
         Try
             Me.schedTasks.DeleteTask(Me.lvTasks.SelectedItems(0).Text & StringTable.GetString(720986086))
             Application.DoEvents()
-            Call ListViewHelper.RefreshItems(Me.lvTasks)
+            Call ListViewHelper.RemoveSelectedItems(Me.lvTasks)
             Me.lblWorkingDir.Text = String.Empty
             Me.lblStartIn.Text = String.Empty
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, StringTable.GetString(720986091), MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub lvTasks_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+        If Me.lvTasks.SelectedItems.Count = 0 Then
+            Me.lblStartIn.Text = String.Empty
+            Me.lblWorkingDir.Text = String.Empty
+            Exit Sub
+        End If
+        Try
+            Me.currentTask = Me.schedTasks.OpenTask(Me.lvTasks.SelectedItems(0).Text & StringTable.GetString(720986086))
+            Me.lblStartIn.Text = currentTask.Parameters
+            Me.lblWorkingDir.Text = currentTask.WorkingDirectory
         Catch ex As Exception
             MessageBox.Show(ex.Message, StringTable.GetString(720986091), MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
