@@ -578,7 +578,17 @@ Partial Public NotInheritable Class StartupManager
             ' This marker is what RemoveStartupItem and ToggleStartupItem test to take the
             ' registry branch.
             retrievedVal(6) = clsConst.cCOMMAND_VALUE
+            AddRetrievedRow(isDefaultSearch, getUperLocation)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+        End Try
+    End Sub
 
+    ''' <summary>
+    ''' Adds the row held in retrievedVal to the list, with its icon, check and baseline colour.
+    ''' </summary>
+    Private Sub AddRetrievedRow(ByVal isDefaultSearch As Boolean, ByVal getUperLocation As Boolean)
+        Try
             ' now add it to the list
             Dim lst As New ListViewItem(retrievedVal)
             ' retrieve the icon
@@ -650,21 +660,7 @@ Partial Public NotInheritable Class StartupManager
                 ' the extension without its dot, so that column 0, sSHORTCUT_EXT and column 6 give
                 ' the file name again
                 retrievedVal(6) = IO.Path.GetExtension(file).TrimStart("."c)
-
-                Dim lst As New ListViewItem(retrievedVal)
-                Dim Ico = IconHelper.GetIcon(If(retrievedVal(5) <> String.Empty, retrievedVal(5), file), IconHelper.IconSize.Small, String.Empty)
-                If Ico IsNot Nothing Then
-                    IL.Images.Add(Ico)
-                    lst.ImageIndex = IL.Images.Count - 1
-                Else
-                    lst.ImageIndex = 0
-                End If
-                lst.Checked = isDefaultSearch
-                If isDefaultSearch = True Then
-                    AdjustColor(retrievedVal(1), lst, getUperLocation)
-                End If
-                LV.Items.Add(lst)
-                Windows.Forms.Application.DoEvents()
+                AddRetrievedRow(isDefaultSearch, getUperLocation)
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
             End Try
