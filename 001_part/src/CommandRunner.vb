@@ -7,8 +7,8 @@ Public NotInheritable Class CommandRunner
     ''' empty.
     ''' </summary>
     Public Shared Function RunCommandAndParse(ByVal argument As String) As String
-        Dim proc As Process
-        Dim reader As StreamReader
+        Dim proc As Process = Nothing
+        Dim reader As StreamReader = Nothing
         Dim matchCount As Byte
         Dim line As String
         Try
@@ -31,9 +31,10 @@ Public NotInheritable Class CommandRunner
                     End If
                 End If
             End While
-            reader.Close()
-            proc.Close()
         Catch ex As Exception
+        Finally
+            If reader IsNot Nothing Then reader.Close()
+            If proc IsNot Nothing Then proc.Close()
         End Try
         Return String.Empty
     End Function
