@@ -3,16 +3,16 @@ Imports Microsoft.Win32
 Public Class StartupEntriesTests
     Private Const RunKey As String = clsConst.sWINLOGON_REG_FIRST_RUN
 
-    Private Shared Function NewValue(ByVal command As String) As String
+    Private Shared Function NewValue(ByVal command As String, Optional ByVal path As String = RunKey) As String
         Dim name As String = "test-" & Guid.NewGuid().ToString("N")
-        Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(RunKey)
+        Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(path)
             key.SetValue(name, command)
         End Using
         Return name
     End Function
 
     Private Shared Sub DeleteValue(ByVal name As String)
-        For Each path As String In {RunKey, clsConst.sWINLOGON_REG_FIRST_RUN_RUN}
+        For Each path As String In {RunKey, clsConst.sWINLOGON_REG_FIRST_RUN_RUN, clsConst.sSERVICES_REG_LOGON_LOGOUT_RUN}
             Using key As RegistryKey = Registry.CurrentUser.CreateSubKey(path)
                 key.DeleteValue(name, False)
             End Using
@@ -50,6 +50,7 @@ Public Class StartupEntriesTests
     <Fact>
     Public Sub SaveBaselineLeavesKnownEntriesUnmarkedAndMarksNewOnes()
         Dim known As String = NewValue("known-" & Guid.NewGuid().ToString("N"))
+        Dim knownOnce As String = NewValue("once-" & Guid.NewGuid().ToString("N"), clsConst.sSERVICES_REG_LOGON_LOGOUT_RUN)
         Dim added As String = Nothing
         Dim baseline As String = Application.StartupPath & clsConst.sBACKUP_FILENAME
         Try
@@ -61,6 +62,7 @@ Public Class StartupEntriesTests
                 added = NewValue("added-" & Guid.NewGuid().ToString("N"))
                 Click(form, "btnRefresh")
                 Assert.NotEqual(Color.Red, Row(form, known).BackColor)
+                Assert.NotEqual(Color.Red, Row(form, knownOnce).BackColor)
                 Assert.Equal(Color.Red, Row(form, added).BackColor)
                 Dim marked As Integer = Field(Of ListView)(form, "lvServices").Items.Cast(Of ListViewItem)().Count(Function(i) i.BackColor = Color.Red)
                 Assert.Equal(marked & " new", Field(Of ToolStripStatusLabel)(form, "CntText").Text)
@@ -68,6 +70,7 @@ Public Class StartupEntriesTests
         Finally
             IO.File.Delete(baseline)
             DeleteValue(known)
+            DeleteValue(knownOnce)
             If added IsNot Nothing Then DeleteValue(added)
         End Try
     End Sub

@@ -24,6 +24,11 @@ Public Class TasksAndAboutTests
                 Assert.Equal("-c ""echo ran > ran.txt""", Field(Of Label)(tasks, "lblStartIn").Text)
                 Assert.Equal(work, Field(Of Label)(tasks, "lblWorkingDir").Text)
 
+                list.SelectedItems.Clear()
+                Click(tasks, "btnRemove")
+                Assert.Equal(2, list.Items.Count)
+                list.Items(0).Selected = True
+
                 Click(tasks, "btnRunNow")
                 Dim ran As String = IO.Path.Combine(work, "ran.txt")
                 Dim waited As Integer = 0

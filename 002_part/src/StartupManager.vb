@@ -207,18 +207,20 @@ Partial Public NotInheritable Class StartupManager
         ' Column 6 equal to cCOMMAND_VALUE marks a registry row. Anything else is a file whose
         ' name is rebuilt from column 0 or the item text plus sSHORTCUT_EXT and column 6.
         ' item.Checked selects the active or disabled location because it was set from
-        ' isDefaultSearch. DeleteValue with False ignores a missing value, and every failure is
-        ' swallowed, so callers cannot tell whether anything was removed.
+        ' isDefaultSearch. DeleteValue with False ignores a missing value, and a failure is shown
+        ' in a message box.
         Try
             If item.SubItems(6).Text = clsConst.cCOMMAND_VALUE Then
                 ' remove registry value
-                ResolveStartupLocation(item.SubItems(3).Text, item.Checked).DeleteValue(item.SubItems(0).Text, False)
+                Using key As RegistryKey = ResolveStartupLocation(item.SubItems(3).Text, item.Checked)
+                    key.DeleteValue(item.SubItems(0).Text, False)
+                End Using
             Else
                 ' remove file
                 System.IO.File.Delete(ResolveStartupLocation(item.SubItems(3).Text, item.Checked) & IO.Path.DirectorySeparatorChar & item.Text & clsConst.sSHORTCUT_EXT & item.SubItems(6).Text)
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -231,15 +233,19 @@ Partial Public NotInheritable Class StartupManager
     Public Sub ToggleStartupItem(ByVal item As ListViewItem, ByVal getHKLM As Boolean)
         Dim source As String, target As String
         Try
-            ' The value is deleted from its current location before it is written to the other
-            ' one, so if the second step fails the entry exists at neither location.
+            ' The value is written to the other location before it is deleted from its current
+            ' one, so if the write fails the entry stays where it was.
             If item.SubItems(6).Text = clsConst.cCOMMAND_VALUE Then
                 ' move registry item
-                ResolveStartupLocation(item.SubItems(3).Text, getHKLM).DeleteValue(item.SubItems(0).Text, False)
+                Using key As RegistryKey = ResolveStartupLocation(item.SubItems(3).Text, Not getHKLM)
+                    CreateShortcut(key, item.SubItems(0).Text, item.SubItems(1).Text)
+                End Using
                 ' DoEvents lets the form repaint between the two steps, and user input can be
                 ' handled in between.
                 Application.DoEvents()
-                CreateShortcut(ResolveStartupLocation(item.SubItems(3).Text, Not getHKLM), item.SubItems(0).Text, item.SubItems(1).Text)
+                Using key As RegistryKey = ResolveStartupLocation(item.SubItems(3).Text, getHKLM)
+                    key.DeleteValue(item.SubItems(0).Text, False)
+                End Using
 
             Else
                 ' move file
@@ -257,17 +263,17 @@ Partial Public NotInheritable Class StartupManager
                 Application.DoEvents()
 
                 ' File.Move throws when the target file already exists or the source is missing.
-                ' That is swallowed and the file stays where it was.
+                ' That is shown, and the file stays where it was.
                 Try
                     ' move the file
                     System.IO.File.Move(source, target & IO.Path.DirectorySeparatorChar & item.SubItems(0).Text & clsConst.sSHORTCUT_EXT & item.SubItems(6).Text)
-                Catch
-
+                Catch ex As Exception
+                    MessageBox.Show(ex.Message)
                 End Try
 
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -460,6 +466,7 @@ Partial Public NotInheritable Class StartupManager
             For Each Val In objRegKey.GetValueNames
                 PrepareAndAddDataToList(objRegKey, Val, isDefaultSearch, EntryType, getUpperLocation)
             Next
+            objRegKey.Close()
         End If
     End Sub
 
@@ -497,6 +504,7 @@ Partial Public NotInheritable Class StartupManager
             Catch ex As Exception
 
             End Try
+            objRegKey.Close()
         End If
     End Sub
 
@@ -709,9 +717,9 @@ Partial Public NotInheritable Class StartupManager
         ' baseline is truncated at once and a failure to open it propagates to the caller.
         objFS = New IO.StreamWriter(executingDir & clsConst.sBACKUP_FILENAME, False)
         Dim cnt As Byte
+        Dim rk(23) As RegistryKey
         Try
 
-            Dim rk(19) As RegistryKey
             rk(0) = Registry.LocalMachine.OpenSubKey(clsConst.sWINLOGON_REG_FIRST_RUN)
             rk(1) = Registry.CurrentUser.OpenSubKey(clsConst.sWINLOGON_REG_FIRST_RUN)
             rk(2) = Registry.LocalMachine.OpenSubKey(clsConst.sWINLOGON_REG_FIRST_RUN_RUN)
@@ -729,14 +737,18 @@ Partial Public NotInheritable Class StartupManager
             rk(13) = Registry.CurrentUser.OpenSubKey(clsConst.sREG_WINLOGON_SHELL)
             rk(14) = Registry.LocalMachine.OpenSubKey(clsConst.sREG_WINLOGON_SHELL_SERVICE)
             rk(15) = Registry.CurrentUser.OpenSubKey(clsConst.sREG_WINLOGON_SHELL_SERVICE)
-            rk(16) = Registry.LocalMachine.OpenSubKey(clsConst.sREG_WINLOGON_NOTIFY)
-            rk(17) = Registry.CurrentUser.OpenSubKey(clsConst.sREG_WINLOGON_NOTIFY)
-            rk(18) = Registry.LocalMachine.OpenSubKey(clsConst.sREG_WINLOGON_NOTIFY_SERVICE)
-            rk(19) = Registry.CurrentUser.OpenSubKey(clsConst.sREG_WINLOGON_NOTIFY_SERVICE)
+            rk(16) = Registry.LocalMachine.OpenSubKey(clsConst.sSERVICES_REG_LOGON_LOGOUT_RUN)
+            rk(17) = Registry.CurrentUser.OpenSubKey(clsConst.sSERVICES_REG_LOGON_LOGOUT_RUN)
+            rk(18) = Registry.LocalMachine.OpenSubKey(clsConst.sSERVICES_REG_LOGON_LOGOUT_RUNONCE)
+            rk(19) = Registry.CurrentUser.OpenSubKey(clsConst.sSERVICES_REG_LOGON_LOGOUT_RUNONCE)
+            rk(20) = Registry.LocalMachine.OpenSubKey(clsConst.sREG_WINLOGON_NOTIFY)
+            rk(21) = Registry.CurrentUser.OpenSubKey(clsConst.sREG_WINLOGON_NOTIFY)
+            rk(22) = Registry.LocalMachine.OpenSubKey(clsConst.sREG_WINLOGON_NOTIFY_SERVICE)
+            rk(23) = Registry.CurrentUser.OpenSubKey(clsConst.sREG_WINLOGON_NOTIFY_SERVICE)
 
-            ' Indices 0 to 15 export every value and 16 to 19 only the DLL-name values. Keep the
+            ' Indices 0 to 19 export every value and 20 to 23 only the DLL-name values. Keep the
             ' notify keys in the last four slots when adding keys.
-            For cnt = 0 To 15
+            For cnt = 0 To 19
                 If Not rk(cnt) Is Nothing Then
                     For Each Val As String In rk(cnt).GetValueNames
                         objFS.WriteLine(rk(cnt).GetValue(Val))
@@ -744,7 +756,7 @@ Partial Public NotInheritable Class StartupManager
                 End If
             Next
 
-            For cnt = 16 To 19
+            For cnt = 20 To 23
                 If Not rk(cnt) Is Nothing Then
                     For Each Val As String In rk(cnt).GetValueNames
                         ' This is the same filter as RetRegLoc2, so the baseline holds the same
@@ -786,6 +798,9 @@ Partial Public NotInheritable Class StartupManager
             ' Closing in Finally flushes what was written, so after a failure partway the baseline
             ' holds only the lines written up to then.
             objFS.Close()
+            For Each k As RegistryKey In rk
+                If k IsNot Nothing Then k.Close()
+            Next
         End Try
     End Sub
 

@@ -82,6 +82,7 @@ Partial Public NotInheritable Class TaskListForm
     Private Sub btnRemove_Click(ByVal sender As Object, ByVal e As EventArgs)
         Dim text As String = StringTable.GetString(720985119)
 
+        If Me.lvTasks.SelectedItems.Count = 0 Then Exit Sub
         If Not MessageBox.Show(text & Me.lvTasks.SelectedItems(0).Text & StringTable.GetString(720985129), StringTable.GetString(720985171), MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = DialogResult.Yes Then Exit Sub
         Try
             Me.schedTasks.DeleteTask(Me.lvTasks.SelectedItems(0).Text & StringTable.GetString(720986086))
