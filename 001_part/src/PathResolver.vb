@@ -65,7 +65,7 @@ Friend Module PathResolver
     ''' True when the path exists as a file or a directory; False otherwise, including when the
     ''' check throws.
     ''' </summary>
-    Public Function PathMissing(ByVal filePath As String) As Boolean
+    Public Function PathExists(ByVal filePath As String) As Boolean
         Dim result As Boolean
         Try
             If File.Exists(filePath) OrElse Directory.Exists(filePath) Then
@@ -101,7 +101,7 @@ Friend Module PathResolver
             Else
                 candidate = folder & StringTable.GetString(2057780839) & fileName
             End If
-            If PathMissing(candidate) Then
+            If PathExists(candidate) Then
                 Return candidate
             End If
         Next
@@ -134,7 +134,7 @@ Friend Module PathResolver
             End If
             ' FixSystemPath lowercases, so filePath is lowercase from here on.
             filePath = FixSystemPath(filePath)
-            If PathMissing(filePath) Then
+            If PathExists(filePath) Then
                 Return filePath
             End If
             Try
