@@ -41,7 +41,7 @@ Public NotInheritable Class ManagerForm
         manager.ScanShortcutFolders(False)
         manager.ScanAlternateShortcutFolders(False)
         statusLabel.Text = lvServices.Items.Count & " entries"
-        CntText.Text = manager.GetDisabledCount() & " new"
+        CntText.Text = manager.GetBadEntryCount() & " new"
         scanning = False
     End Sub
 

@@ -28,7 +28,7 @@ Partial Public NotInheritable Class StartupManager
     Dim ShellLink As clsShortcut.ShellShortcut
     ''' <summary>
     ''' This count accumulates across every scan on this instance and is never reset.
-    ''' GetDisabledCount returns this running total.
+    ''' GetBadEntryCount returns this running total.
     ''' </summary>
     Private totalBadEntries As Int16 = 0
 
@@ -228,31 +228,31 @@ Partial Public NotInheritable Class StartupManager
     ''' Disables or enables a specified entry.
     ''' </summary>
     ''' <param name="item">Item to disable or enable.</param>
-    ''' <param name="getHKLM">Indicates that the entry is currently at its active location.</param>
+    ''' <param name="getUpperLocation">Indicates that the entry is currently at its active location.</param>
     ''' <remarks></remarks>
-    Public Sub ToggleStartupItem(ByVal item As ListViewItem, ByVal getHKLM As Boolean)
+    Public Sub ToggleStartupItem(ByVal item As ListViewItem, ByVal getUpperLocation As Boolean)
         Dim source As String, target As String
         Try
             ' The value is written to the other location before it is deleted from its current
             ' one, so if the write fails the entry stays where it was.
             If item.SubItems(6).Text = clsConst.cCOMMAND_VALUE Then
                 ' move registry item
-                Using key As RegistryKey = ResolveStartupLocation(item.SubItems(3).Text, Not getHKLM)
+                Using key As RegistryKey = ResolveStartupLocation(item.SubItems(3).Text, Not getUpperLocation)
                     CreateShortcut(key, item.SubItems(0).Text, item.SubItems(1).Text)
                 End Using
                 ' DoEvents lets the form repaint between the two steps, and user input can be
                 ' handled in between.
                 Application.DoEvents()
-                Using key As RegistryKey = ResolveStartupLocation(item.SubItems(3).Text, getHKLM)
+                Using key As RegistryKey = ResolveStartupLocation(item.SubItems(3).Text, getUpperLocation)
                     key.DeleteValue(item.SubItems(0).Text, False)
                 End Using
 
             Else
                 ' move file
                 ' get source
-                source = ResolveStartupLocation(item.SubItems(3).Text, getHKLM) & IO.Path.DirectorySeparatorChar & item.SubItems(0).Text & clsConst.sSHORTCUT_EXT & item.SubItems(6).Text
+                source = ResolveStartupLocation(item.SubItems(3).Text, getUpperLocation) & IO.Path.DirectorySeparatorChar & item.SubItems(0).Text & clsConst.sSHORTCUT_EXT & item.SubItems(6).Text
                 ' get target
-                target = ResolveStartupLocation(item.SubItems(3).Text, Not getHKLM)
+                target = ResolveStartupLocation(item.SubItems(3).Text, Not getUpperLocation)
 
                 ' check if target dir is available
                 If Not IO.Directory.Exists(target) Then
@@ -402,9 +402,9 @@ Partial Public NotInheritable Class StartupManager
         ReadRegLoc(Registry.LocalMachine, clsConst.sSERVICES_REG_LOGON_LOGOUT_RUNONCE, False, clsConst.tSERVICES_REG_LOGON_LOGOUT_RUN_ACT, getupperlocation)
         ReadRegLoc(Registry.LocalMachine, clsConst.sREG_WINLOGON_SHELL, True, clsConst.tREG_WINLOGON_SHELL_ACT, getupperlocation)
         ReadRegLoc(Registry.LocalMachine, clsConst.sREG_WINLOGON_SHELL_SERVICE, False, clsConst.tREG_WINLOGON_SHELL_ACT, getupperlocation)
-        ' Notify keys go through RetRegLoc2, so only their DLL-name values are listed.
-        RetRegLoc2(Registry.LocalMachine, clsConst.sREG_WINLOGON_NOTIFY, True, clsConst.tWINLOGON_REG_LOGON_LOGOUT_NOTIFY_ACT, getupperlocation)
-        RetRegLoc2(Registry.LocalMachine, clsConst.sREG_WINLOGON_NOTIFY_SERVICE, False, clsConst.tWINLOGON_REG_LOGON_LOGOUT_NOTIFY_ACT, getupperlocation)
+        ' Notify keys go through ReadDllRegLoc, so only their DLL-name values are listed.
+        ReadDllRegLoc(Registry.LocalMachine, clsConst.sREG_WINLOGON_NOTIFY, True, clsConst.tWINLOGON_REG_LOGON_LOGOUT_NOTIFY_ACT, getupperlocation)
+        ReadDllRegLoc(Registry.LocalMachine, clsConst.sREG_WINLOGON_NOTIFY_SERVICE, False, clsConst.tWINLOGON_REG_LOGON_LOGOUT_NOTIFY_ACT, getupperlocation)
     End Sub
 
     ''' <summary>
@@ -439,8 +439,8 @@ Partial Public NotInheritable Class StartupManager
         ReadRegLoc(Registry.CurrentUser, clsConst.sSERVICES_REG_LOGON_LOGOUT_RUNONCE, False, clsConst.tSERVICES_REG_LOGON_LOGOUT_RUN_CU_ACT, getupperlocation)
         ReadRegLoc(Registry.CurrentUser, clsConst.sREG_WINLOGON_SHELL, True, clsConst.tREG_WINLOGON_SHELL_CU_ACT, getupperlocation)
         ReadRegLoc(Registry.CurrentUser, clsConst.sREG_WINLOGON_SHELL_SERVICE, False, clsConst.tREG_WINLOGON_SHELL_CU_ACT, getupperlocation)
-        RetRegLoc2(Registry.CurrentUser, clsConst.sREG_WINLOGON_NOTIFY, True, clsConst.tWINLOGON_REG_LOGON_LOGOUT_NOTIFY_CU_ACT, getupperlocation)
-        RetRegLoc2(Registry.CurrentUser, clsConst.sREG_WINLOGON_NOTIFY_SERVICE, False, clsConst.tWINLOGON_REG_LOGON_LOGOUT_NOTIFY_CU_ACT, getupperlocation)
+        ReadDllRegLoc(Registry.CurrentUser, clsConst.sREG_WINLOGON_NOTIFY, True, clsConst.tWINLOGON_REG_LOGON_LOGOUT_NOTIFY_CU_ACT, getupperlocation)
+        ReadDllRegLoc(Registry.CurrentUser, clsConst.sREG_WINLOGON_NOTIFY_SERVICE, False, clsConst.tWINLOGON_REG_LOGON_LOGOUT_NOTIFY_CU_ACT, getupperlocation)
     End Sub
 
     ''' <summary>
@@ -479,7 +479,7 @@ Partial Public NotInheritable Class StartupManager
     ''' <param name="EntryType">Type of entry to output.</param>
     ''' <param name="getUpperLocation">Determines if to use upper locations of the entry key.</param>
     ''' <remarks></remarks>
-    Private Sub RetRegLoc2(ByVal key As RegistryKey, ByVal KeyPath As String, ByVal isDefaultSearch As Boolean, ByVal EntryType As String, ByVal getUpperLocation As Boolean)
+    Private Sub ReadDllRegLoc(ByVal key As RegistryKey, ByVal KeyPath As String, ByVal isDefaultSearch As Boolean, ByVal EntryType As String, ByVal getUpperLocation As Boolean)
         Dim objRegKey As RegistryKey
         Dim Val As String
         Try
@@ -513,7 +513,7 @@ Partial Public NotInheritable Class StartupManager
     ''' </summary>
     ''' <param name="valueName">File name to look for.</param>
     ''' <remarks></remarks>
-    Private Function DoesContainPossibleException(ByVal valueName As String) As Boolean
+    Private Function IsRunningOrScheduled(ByVal valueName As String) As Boolean
         ' An empty name must return False here, because InStr with an empty search string returns
         ' 1 and every task would match.
         If valueName <> String.Empty Then
@@ -552,9 +552,9 @@ Partial Public NotInheritable Class StartupManager
     ''' <param name="Val">Name of the value to read.</param>
     ''' <param name="isDefaultSearch">Indicates if the entry is enabled.</param>
     ''' <param name="EntryType">Type of entry to output.</param>
-    ''' <param name="getUperLocation">Indicates if the entry uses the upper location.</param>
+    ''' <param name="getUpperLocation">Indicates if the entry uses the upper location.</param>
     ''' <remarks></remarks>
-    Private Sub PrepareAndAddDataToList(ByVal key As RegistryKey, ByVal Val As String, ByVal isDefaultSearch As Boolean, ByVal EntryType As String, ByVal getUperLocation As Boolean)
+    Private Sub PrepareAndAddDataToList(ByVal key As RegistryKey, ByVal Val As String, ByVal isDefaultSearch As Boolean, ByVal EntryType As String, ByVal getUpperLocation As Boolean)
         Try
             ' The unnamed default value has an empty name and is not listed.
             If Val = String.Empty Then Exit Sub
@@ -575,7 +575,7 @@ Partial Public NotInheritable Class StartupManager
             retrievedVal(3) = clsConst.cCOMMAND_VALUE & EntryType
 
             ' check whether it is running
-            If DoesContainPossibleException(IO.Path.GetFileName(retrievedVal(5))) Then
+            If IsRunningOrScheduled(IO.Path.GetFileName(retrievedVal(5))) Then
                 ' Column 4 reuses the location constants as running-state markers:
                 ' cSYSTEM_LOCATION means the file matched a running process or a task.
                 retrievedVal(4) = clsConst.cSYSTEM_LOCATION
@@ -586,7 +586,7 @@ Partial Public NotInheritable Class StartupManager
             ' This marker is what RemoveStartupItem and ToggleStartupItem test to take the
             ' registry branch.
             retrievedVal(6) = clsConst.cCOMMAND_VALUE
-            AddRetrievedRow(isDefaultSearch, getUperLocation)
+            AddRetrievedRow(isDefaultSearch, getUpperLocation)
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
@@ -595,7 +595,7 @@ Partial Public NotInheritable Class StartupManager
     ''' <summary>
     ''' Adds the row held in retrievedVal to the list, with its icon, check and baseline colour.
     ''' </summary>
-    Private Sub AddRetrievedRow(ByVal isDefaultSearch As Boolean, ByVal getUperLocation As Boolean)
+    Private Sub AddRetrievedRow(ByVal isDefaultSearch As Boolean, ByVal getUpperLocation As Boolean)
         Try
             ' now add it to the list
             Dim lst As New ListViewItem(retrievedVal)
@@ -620,7 +620,7 @@ Partial Public NotInheritable Class StartupManager
             ' Only enabled entries are compared with the baseline.
             lst.Checked = isDefaultSearch
             If isDefaultSearch = True Then
-                AdjustColor(retrievedVal(1), lst, getUperLocation)
+                AdjustColor(retrievedVal(1), lst, getUpperLocation)
             End If
 
             LV.Items.Add(lst)
@@ -641,9 +641,9 @@ Partial Public NotInheritable Class StartupManager
     ''' <param name="files">Files to add.</param>
     ''' <param name="isDefaultSearch">Indicates if the entries are enabled.</param>
     ''' <param name="EntryType">Type of entry to output; it resolves back to the folder.</param>
-    ''' <param name="getUperLocation">Indicates if the entry uses the upper location.</param>
+    ''' <param name="getUpperLocation">Indicates if the entry uses the upper location.</param>
     ''' <remarks></remarks>
-    Private Sub PrepareAndAddDataToList(ByVal files() As String, ByVal isDefaultSearch As Boolean, ByVal EntryType As String, ByVal getUperLocation As Boolean)
+    Private Sub PrepareAndAddDataToList(ByVal files() As String, ByVal isDefaultSearch As Boolean, ByVal EntryType As String, ByVal getUpperLocation As Boolean)
         For Each file As String In files
             Try
                 retrievedVal(0) = IO.Path.GetFileNameWithoutExtension(file)
@@ -660,7 +660,7 @@ Partial Public NotInheritable Class StartupManager
                     retrievedVal(2) = clsConst.cPROGRAM_LOCATION
                 End If
                 retrievedVal(3) = EntryType
-                If DoesContainPossibleException(IO.Path.GetFileName(retrievedVal(5))) Then
+                If IsRunningOrScheduled(IO.Path.GetFileName(retrievedVal(5))) Then
                     retrievedVal(4) = clsConst.cSYSTEM_LOCATION
                 Else
                     retrievedVal(4) = clsConst.cPROGRAM_LOCATION
@@ -668,7 +668,7 @@ Partial Public NotInheritable Class StartupManager
                 ' the extension without its dot, so that column 0, sSHORTCUT_EXT and column 6 give
                 ' the file name again
                 retrievedVal(6) = IO.Path.GetExtension(file).TrimStart("."c)
-                AddRetrievedRow(isDefaultSearch, getUperLocation)
+                AddRetrievedRow(isDefaultSearch, getUpperLocation)
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
             End Try
@@ -680,9 +680,9 @@ Partial Public NotInheritable Class StartupManager
     ''' </summary>
     ''' <param name="retVal">Value of the retrieved key value of the item.</param>
     ''' <param name="lstItem">Item to be colored.</param>
-    ''' <param name="isHKLM">Indicates if the current item uses the upper location.</param>
+    ''' <param name="getUpperLocation">Indicates if the current item uses the upper location.</param>
     ''' <remarks></remarks>
-    Private Sub AdjustColor(ByVal retVal As String, ByVal lstItem As ListViewItem, ByVal isHKLM As Boolean)
+    Private Sub AdjustColor(ByVal retVal As String, ByVal lstItem As ListViewItem, ByVal getUpperLocation As Boolean)
         Try
             ' An entry is marked only when a baseline exists and its command text is not an exact,
             ' case-sensitive line of it. With no baseline file, nothing is marked.
@@ -691,7 +691,7 @@ Partial Public NotInheritable Class StartupManager
                 lstItem.ForeColor = Color.White '<-- Change the foreground color
                 ' Only entries read with getupperlocation False are counted. Past 32767 the Int16
                 ' increment overflows, the catch swallows it and the count stays at 32767.
-                If Not isHKLM Then totalBadEntries += 1
+                If Not getUpperLocation Then totalBadEntries += 1
             End If
         Catch ex As Exception
         End Try
@@ -759,7 +759,7 @@ Partial Public NotInheritable Class StartupManager
             For cnt = 20 To 23
                 If Not rk(cnt) Is Nothing Then
                     For Each Val As String In rk(cnt).GetValueNames
-                        ' This is the same filter as RetRegLoc2, so the baseline holds the same
+                        ' This is the same filter as ReadDllRegLoc, so the baseline holds the same
                         ' command text that column 1 shows for these keys.
                         If Val.ToLower = clsConst.sREG_KEY_DLLNAME OrElse Val.ToLower = clsConst.sREG_KEY_DLLNAME_OPT Then
                             objFS.WriteLine(rk(cnt).GetValue(Val))
@@ -816,14 +816,14 @@ Partial Public NotInheritable Class StartupManager
         End If
 
         objFS = New IO.StreamReader(executingDir & clsConst.sBACKUP_FILENAME)
-        Dim retun() As String = Nothing
+        Dim entries() As String = Nothing
         Dim i As Short = 0
         Try
-            ' An empty file never enters the loop, so retun stays Nothing, the same as for a
+            ' An empty file never enters the loop, so entries stays Nothing, the same as for a
             ' missing file.
             While objFS.Peek >= 0
-                ReDim Preserve retun(i)
-                retun(i) = objFS.ReadLine
+                ReDim Preserve entries(i)
+                entries(i) = objFS.ReadLine
                 i += 1
             End While
         Catch ex As Exception
@@ -831,7 +831,7 @@ Partial Public NotInheritable Class StartupManager
         Finally
             objFS.Close()
         End Try
-        Return retun
+        Return entries
     End Function
 
     ''' <summary>
@@ -839,7 +839,7 @@ Partial Public NotInheritable Class StartupManager
     ''' </summary>
     ''' <returns>The total of bad entries.</returns>
     ''' <remarks></remarks>
-    Public Function GetDisabledCount() As Int16
+    Public Function GetBadEntryCount() As Int16
         Return totalBadEntries
     End Function
 
