@@ -34,7 +34,7 @@ Public Class ServicesTests
                 Dim state As String = unchanged.SubItems(1).Text
                 changed.Checked = Not changed.Checked
                 Click(services, "btnApply")
-                Assert.Equal(ServiceHelper.ReadServiceStatus(changed.SubItems(9).Text, changed.SubItems(2).Text, ServiceHelper.ServiceAction.ChangeStartMode, ServiceHelper.StartupMode.Disabled), changed.SubItems(1).Text)
+                Assert.Equal(ServiceHelper.InvokeServiceMethod(changed.SubItems(9).Text, changed.SubItems(2).Text, ServiceHelper.ServiceAction.ChangeStartMode, ServiceHelper.StartupMode.Disabled), changed.SubItems(1).Text)
                 Assert.Equal(state, unchanged.SubItems(1).Text)
             End Using
         End Using
@@ -49,8 +49,8 @@ Public Class ServicesTests
     End Sub
 
     <Fact>
-    Public Sub ReadServiceStatusReportsAFailedQueryWithTheCode8Text()
-        Assert.Equal(StringTable.GetString(2057779366), ServiceHelper.ReadServiceStatus("Win32_Service", "O'x\y", ServiceHelper.ServiceAction.StartService, ServiceHelper.StartupMode.Boot))
+    Public Sub InvokeServiceMethodReportsAFailedQueryWithTheCode8Text()
+        Assert.Equal(StringTable.GetString(2057779366), ServiceHelper.InvokeServiceMethod("Win32_Service", "O'x\y", ServiceHelper.ServiceAction.StartService, ServiceHelper.StartupMode.Boot))
     End Sub
 
     <Fact>

@@ -49,7 +49,7 @@ Public NotInheritable Class MainForm
         message.Refresh()
         For Each row As System.Windows.Forms.ListViewItem In MainList.Items
             If row.Checked <> CBool(row.Tag) Then
-                row.SubItems(colStatus.Index).Text = ServiceHelper.ReadServiceStatus(row.SubItems(colClass.Index).Text, row.SubItems(colSName.Index).Text, ServiceHelper.ServiceAction.ChangeStartMode, If(row.Checked, ServiceHelper.StartupMode.Manual, ServiceHelper.StartupMode.Disabled))
+                row.SubItems(colStatus.Index).Text = ServiceHelper.InvokeServiceMethod(row.SubItems(colClass.Index).Text, row.SubItems(colSName.Index).Text, ServiceHelper.ServiceAction.ChangeStartMode, If(row.Checked, ServiceHelper.StartupMode.Manual, ServiceHelper.StartupMode.Disabled))
             End If
         Next
         message.Close()

@@ -124,7 +124,7 @@ Partial Friend Module ServiceHelper
     ''' Queries className for serviceName and invokes the chosen method on each match. Returns the
     ''' message for the last return code; any exception gives the code-8 text.
     ''' </summary>
-    Public Function ReadServiceStatus(ByVal className As String, ByVal serviceName As String, ByVal action As ServiceAction, ByVal mode As StartupMode) As String
+    Public Function InvokeServiceMethod(ByVal className As String, ByVal serviceName As String, ByVal action As ServiceAction, ByVal mode As StartupMode) As String
         Dim returnCode As Integer
         Dim methodName As String
         Dim modeName As String
@@ -183,7 +183,7 @@ Partial Friend Module ServiceHelper
     End Function
 
     ''' <summary>
-    ''' Values 0–4 are fixed. ParseStartupMode never returns System, and ReadServiceStatus treats
+    ''' Values 0–4 are fixed. ParseStartupMode never returns System, and InvokeServiceMethod treats
     ''' Boot as no mode.
     ''' </summary>
     Public Enum StartupMode As Integer
@@ -195,7 +195,7 @@ Partial Friend Module ServiceHelper
     End Enum
 
     ''' <summary>
-    ''' The service methods that ReadServiceStatus invokes.
+    ''' The service methods that InvokeServiceMethod invokes.
     ''' </summary>
     Public Enum ServiceAction As Integer
         StartService
