@@ -16,9 +16,9 @@ Public NotInheritable Class AboutForm
     ''' </summary>
     Private Sub SetupForm()
         Me.Text = AppInfo.AppName
-        Me.Icon = Resources2.icon
+        Me.Icon = Resources.icon
         Me.Label1.Text = AppInfo.AppName
         Me.Label2.Text = AppInfo.Title
-        Me.PictureBox1.Image = Resources2.icon.ToBitmap()
+        Me.PictureBox1.Image = Resources.icon.ToBitmap()
     End Sub
 End Class

@@ -14,7 +14,7 @@ Public NotInheritable Class MainForm
     End Sub
 
     Private Sub SetupForm()
-        Me.Icon = Resources2.icon
+        Me.Icon = Resources.icon
     End Sub
 
     ''' <summary>

@@ -14,9 +14,9 @@ Public NotInheritable Class ManagerForm
 
     Private Sub SetupForm()
         Me.Text = AppInfo.Title
-        Me.Icon = Resources2.icon
+        Me.Icon = Resources.icon
         ' index 0 is the default image of rows without an icon of their own
-        imageList1.Images.Add(Resources2.icon)
+        imageList1.Images.Add(Resources.icon)
         ScanEntries()
     End Sub
 

@@ -6,6 +6,6 @@ Public NotInheritable Class MessageForm
     End Sub
     Private Sub SetIcon()
         ' A missing "icon" resource entry makes this Nothing rather than throwing.
-        Icon = Resources2.icon
+        Icon = Resources.icon
     End Sub
 End Class

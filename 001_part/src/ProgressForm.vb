@@ -17,7 +17,7 @@ Public NotInheritable Class ProgressForm
     End Sub
 
     Private Sub SetupForm()
-        Me.Icon = Resources2.icon
+        Me.Icon = Resources.icon
         Me.Text = AppInfo.AppName
         Timer1.Start()
     End Sub

@@ -13,8 +13,8 @@ Partial Public NotInheritable Class TaskListForm
         schedTasks = New TaskScheduler.ScheduledTasks
         Me.Text = StringTable.GetString(720986060)
 
-        Me.Icon = Resources2.icon
-        Me.imlIcons.Images.Add(Resources2.taskImage)
+        Me.Icon = Resources.icon
+        Me.imlIcons.Images.Add(Resources.taskImage)
 
         AddHandler Me.lvTasks.SelectedIndexChanged, AddressOf lvTasks_SelectedIndexChanged
 

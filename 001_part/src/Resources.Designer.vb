@@ -6,7 +6,7 @@ Option Explicit On
 '''</summary>
 <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Resources.Tools.StronglyTypedResourceBuilder", "2.0.0.0"),  _
  Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
-Friend NotInheritable Class Resources2
+Friend NotInheritable Class Resources
 
     Private Shared resourceMan As Global.System.Resources.ResourceManager
 
@@ -22,7 +22,7 @@ Friend NotInheritable Class Resources2
     Friend Shared ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
         Get
             If Object.ReferenceEquals(resourceMan, Nothing) Then
-                Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager("ServiceManager.Resources", GetType(Resources2).Assembly)
+                Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager("ServiceManager.Resources", GetType(Resources).Assembly)
                 resourceMan = temp
             End If
             Return resourceMan
