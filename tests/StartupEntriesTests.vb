@@ -26,7 +26,7 @@ Public Class StartupEntriesTests
     End Function
 
     Private Shared Function Row(ByVal form As ManagerForm, ByVal name As String) As ListViewItem
-        Return Field(Of ListView)(form, "lvServices").Items.Cast(Of ListViewItem)().FirstOrDefault(Function(i) i.Text = name)
+        Return Field(Of ListView)(form, "lvStartupEntries").Items.Cast(Of ListViewItem)().FirstOrDefault(Function(i) i.Text = name)
     End Function
 
     <Fact>
@@ -64,7 +64,7 @@ Public Class StartupEntriesTests
                 Assert.NotEqual(Color.Red, Row(form, known).BackColor)
                 Assert.NotEqual(Color.Red, Row(form, knownOnce).BackColor)
                 Assert.Equal(Color.Red, Row(form, added).BackColor)
-                Dim marked As Integer = Field(Of ListView)(form, "lvServices").Items.Cast(Of ListViewItem)().Count(Function(i) i.BackColor = Color.Red)
+                Dim marked As Integer = Field(Of ListView)(form, "lvStartupEntries").Items.Cast(Of ListViewItem)().Count(Function(i) i.BackColor = Color.Red)
                 Assert.Equal(marked & " new", Field(Of ToolStripStatusLabel)(form, "CntText").Text)
             End Using
         Finally

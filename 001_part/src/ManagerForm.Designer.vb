@@ -17,7 +17,7 @@ Partial Class ManagerForm
     Private btnUp As System.Windows.Forms.Button
     Private btnBack As System.Windows.Forms.Button
     Private splitContainer2 As System.Windows.Forms.SplitContainer
-    Private lvServices As System.Windows.Forms.ListView
+    Private lvStartupEntries As System.Windows.Forms.ListView
     Private btnGo As System.Windows.Forms.Button
     Private toolStripSplitButton1 As System.Windows.Forms.ToolStripSplitButton
     Private toolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
@@ -97,7 +97,7 @@ Partial Class ManagerForm
         Me.statusStrip1 = New System.Windows.Forms.StatusStrip()
         Me.statusLabel = New System.Windows.Forms.ToolStripStatusLabel()
         Me.CntText = New System.Windows.Forms.ToolStripStatusLabel()
-        Me.lvServices = New System.Windows.Forms.ListView()
+        Me.lvStartupEntries = New System.Windows.Forms.ListView()
         Me.columnHeader1 = New System.Windows.Forms.ColumnHeader()
         Me.columnHeader2 = New System.Windows.Forms.ColumnHeader()
         Me.columnHeader3 = New System.Windows.Forms.ColumnHeader()
@@ -173,19 +173,19 @@ Partial Class ManagerForm
         '
         Me.CntText.Name = "CntText"
         '
-        'lvServices
+        'lvStartupEntries
         '
-        Me.lvServices.CheckBoxes = True
-        Me.lvServices.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.columnHeader1, Me.columnHeader2, Me.columnHeader3, Me.columnHeader4, Me.columnHeader5, Me.columnHeader6, Me.columnHeader7})
-        Me.lvServices.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.lvServices.FullRowSelect = True
-        Me.lvServices.HideSelection = False
-        Me.lvServices.Name = "lvServices"
-        Me.lvServices.SmallImageList = Me.imageList1
-        Me.lvServices.TabIndex = 1
-        Me.lvServices.UseCompatibleStateImageBehavior = False
-        Me.lvServices.View = System.Windows.Forms.View.Details
-        AddHandler Me.lvServices.ItemChecked, AddressOf lvServices_ItemChecked
+        Me.lvStartupEntries.CheckBoxes = True
+        Me.lvStartupEntries.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.columnHeader1, Me.columnHeader2, Me.columnHeader3, Me.columnHeader4, Me.columnHeader5, Me.columnHeader6, Me.columnHeader7})
+        Me.lvStartupEntries.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.lvStartupEntries.FullRowSelect = True
+        Me.lvStartupEntries.HideSelection = False
+        Me.lvStartupEntries.Name = "lvStartupEntries"
+        Me.lvStartupEntries.SmallImageList = Me.imageList1
+        Me.lvStartupEntries.TabIndex = 1
+        Me.lvStartupEntries.UseCompatibleStateImageBehavior = False
+        Me.lvStartupEntries.View = System.Windows.Forms.View.Details
+        AddHandler Me.lvStartupEntries.ItemChecked, AddressOf lvStartupEntries_ItemChecked
         '
         'columnHeader1
         '
@@ -232,7 +232,7 @@ Partial Class ManagerForm
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(960, 480)
-        Me.Controls.Add(Me.lvServices)
+        Me.Controls.Add(Me.lvStartupEntries)
         Me.Controls.Add(Me.statusStrip1)
         Me.Controls.Add(Me.toolStrip1)
         Me.Name = "ManagerForm"

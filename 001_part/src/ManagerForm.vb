@@ -26,11 +26,11 @@ Public NotInheritable Class ManagerForm
     ''' </summary>
     Private Sub ScanEntries()
         scanning = True
-        lvServices.Items.Clear()
+        lvStartupEntries.Items.Clear()
         Do While imageList1.Images.Count > 1
             imageList1.Images.RemoveAt(1)
         Loop
-        manager = New StartupManager(lvServices, imageList1)
+        manager = New StartupManager(lvStartupEntries, imageList1)
         manager.CollectRunningProcessNames()
         manager.ReadRunKeyMachine(False)
         manager.ReadRunOnceKeyMachine(False)
@@ -40,7 +40,7 @@ Public NotInheritable Class ManagerForm
         manager.ReadAllCurrentUserKeys(False)
         manager.ScanShortcutFolders(False)
         manager.ScanAlternateShortcutFolders(False)
-        statusLabel.Text = lvServices.Items.Count & " entries"
+        statusLabel.Text = lvStartupEntries.Items.Count & " entries"
         CntText.Text = manager.GetBadEntryCount() & " new"
         scanning = False
     End Sub
@@ -48,7 +48,7 @@ Public NotInheritable Class ManagerForm
     ''' <summary>
     ''' A click on a check box enables or disables the entry from the state before the click.
     ''' </summary>
-    Private Sub lvServices_ItemChecked(ByVal sender As Object, ByVal e As ItemCheckedEventArgs)
+    Private Sub lvStartupEntries_ItemChecked(ByVal sender As Object, ByVal e As ItemCheckedEventArgs)
         If scanning Then Exit Sub
         manager.ToggleStartupItem(e.Item, Not e.Item.Checked)
         BeginInvoke(New MethodInvoker(AddressOf ScanEntries))
@@ -59,11 +59,11 @@ Public NotInheritable Class ManagerForm
     End Sub
 
     Private Sub btnRemoveVol_Click(ByVal sender As Object, ByVal e As EventArgs)
-        For Each item As ListViewItem In lvServices.SelectedItems
+        For Each item As ListViewItem In lvStartupEntries.SelectedItems
             manager.RemoveStartupItem(item)
         Next
-        ListViewHelper.RemoveSelectedItems(lvServices)
-        statusLabel.Text = lvServices.Items.Count & " entries"
+        ListViewHelper.RemoveSelectedItems(lvStartupEntries)
+        statusLabel.Text = lvStartupEntries.Items.Count & " entries"
     End Sub
 
     Private Sub toolStripButton1_Click(ByVal sender As Object, ByVal e As EventArgs)
