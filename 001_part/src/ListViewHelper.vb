@@ -2,9 +2,9 @@ Public NotInheritable Class ListViewHelper
     Public Shared Sub RemoveSelectedItems(ByVal list As ListView)
         Dim selectedIndex As Short
         If list.SelectedItems.Count > 0 Then
-            ' First selected index; after removal it lies between 0 and Count. CShort throws above
-            ' 32767.
-            selectedIndex = CShort(list.SelectedItems(0).Index)
+            ' First selected index; after removal it lies between 0 and Count. The Short throws
+            ' above 32767.
+            selectedIndex = list.SelectedItems(0).Index
             For Each item As ListViewItem In list.SelectedItems
                 item.Remove()
             Next

@@ -113,7 +113,7 @@ Friend Module PathResolver
     ''' two parent levels exist.
     ''' </summary>
     Private Function GetRootDirectory() As String
-        Return Directory.GetParent(Directory.GetParent(Environment.SystemDirectory.ToString()).ToString()).ToString()
+        Return Directory.GetParent(Directory.GetParent(Environment.SystemDirectory).ToString()).ToString()
     End Function
 
     ''' <summary>

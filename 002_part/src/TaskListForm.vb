@@ -80,10 +80,8 @@ Partial Public NotInheritable Class TaskListForm
     End Sub
 
     Private Sub btnRemove_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Dim text As String = StringTable.GetString(720985119)
-
         If Me.lvTasks.SelectedItems.Count = 0 Then Exit Sub
-        If Not MessageBox.Show(text & Me.lvTasks.SelectedItems(0).Text & StringTable.GetString(720985129), StringTable.GetString(720985171), MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = DialogResult.Yes Then Exit Sub
+        If Not MessageBox.Show(StringTable.GetString(720985119) & Me.lvTasks.SelectedItems(0).Text & StringTable.GetString(720985129), StringTable.GetString(720985171), MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = DialogResult.Yes Then Exit Sub
         Try
             Me.schedTasks.DeleteTask(Me.lvTasks.SelectedItems(0).Text & StringTable.GetString(720986086))
             Application.DoEvents()
