@@ -564,24 +564,7 @@ Partial Public NotInheritable Class StartupManager
             ' String throws, reaches the message box below, and that row is skipped.
             retrievedVal(1) = CStr(key.GetValue(Val))
             retrievedVal(5) = PathResolver.ResolveExecutablePath(retrievedVal(1))
-
-            ' An empty extracted path counts as program location.
-            If retrievedVal(5) <> String.Empty AndAlso PathResolver.IsSystemFile(retrievedVal(5)) = True Then
-                retrievedVal(2) = clsConst.cSYSTEM_LOCATION
-            Else
-                retrievedVal(2) = clsConst.cPROGRAM_LOCATION
-            End If
-
             retrievedVal(3) = clsConst.cCOMMAND_VALUE & EntryType
-
-            ' check whether it is running
-            If IsRunningOrScheduled(IO.Path.GetFileName(retrievedVal(5))) Then
-                ' Column 4 reuses the location constants as running-state markers:
-                ' cSYSTEM_LOCATION means the file matched a running process or a task.
-                retrievedVal(4) = clsConst.cSYSTEM_LOCATION
-            Else
-                retrievedVal(4) = clsConst.cPROGRAM_LOCATION
-            End If
 
             ' This marker is what RemoveStartupItem and ToggleStartupItem test to take the
             ' registry branch.
@@ -593,10 +576,27 @@ Partial Public NotInheritable Class StartupManager
     End Sub
 
     ''' <summary>
-    ''' Adds the row held in retrievedVal to the list, with its icon, check and baseline colour.
+    ''' Adds the row held in retrievedVal to the list, with its location and running state (from
+    ''' the file in column 5), icon, check and baseline colour.
     ''' </summary>
     Private Sub AddRetrievedRow(ByVal isDefaultSearch As Boolean, ByVal getUpperLocation As Boolean)
         Try
+            ' An empty extracted path counts as program location.
+            If retrievedVal(5) <> String.Empty AndAlso PathResolver.IsSystemFile(retrievedVal(5)) = True Then
+                retrievedVal(2) = clsConst.cSYSTEM_LOCATION
+            Else
+                retrievedVal(2) = clsConst.cPROGRAM_LOCATION
+            End If
+
+            ' check whether it is running
+            If IsRunningOrScheduled(IO.Path.GetFileName(retrievedVal(5))) Then
+                ' Column 4 reuses the location constants as running-state markers:
+                ' cSYSTEM_LOCATION means the file matched a running process or a task.
+                retrievedVal(4) = clsConst.cSYSTEM_LOCATION
+            Else
+                retrievedVal(4) = clsConst.cPROGRAM_LOCATION
+            End If
+
             ' now add it to the list
             Dim lst As New ListViewItem(retrievedVal)
             ' retrieve the icon
@@ -654,17 +654,7 @@ Partial Public NotInheritable Class StartupManager
                     retrievedVal(1) = file
                 End Try
                 retrievedVal(5) = PathResolver.ResolveExecutablePath(retrievedVal(1))
-                If retrievedVal(5) <> String.Empty AndAlso PathResolver.IsSystemFile(retrievedVal(5)) Then
-                    retrievedVal(2) = clsConst.cSYSTEM_LOCATION
-                Else
-                    retrievedVal(2) = clsConst.cPROGRAM_LOCATION
-                End If
                 retrievedVal(3) = EntryType
-                If IsRunningOrScheduled(IO.Path.GetFileName(retrievedVal(5))) Then
-                    retrievedVal(4) = clsConst.cSYSTEM_LOCATION
-                Else
-                    retrievedVal(4) = clsConst.cPROGRAM_LOCATION
-                End If
                 ' the extension without its dot, so that column 0, sSHORTCUT_EXT and column 6 give
                 ' the file name again
                 retrievedVal(6) = IO.Path.GetExtension(file).TrimStart("."c)
